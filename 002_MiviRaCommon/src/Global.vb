@@ -46,6 +46,15 @@ Public Enum CalibrationFactorScaleEnum
     Percent
     dBm
 End Enum
+Public Enum FrequencyEnum
+    Hz
+    kHz
+    MHz
+    GHz
+End Enum
+Public Enum AmplitudeEnum
+    dBm
+End Enum
 ''' <summary>
 ''' Powers of two, so several status bits can be combined and tested in one value.
 ''' </summary>
