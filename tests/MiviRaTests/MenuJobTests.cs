@@ -95,14 +95,21 @@ namespace MiviRa.Tests
             Settings.Default.DatabaseFile = Path.GetTempFileName();
             File.Delete(Settings.Default.DatabaseFile);
             Form workForm = Open("&File", "&Work Form");
-            ((DataTable)Find<DataGridView>(workForm).DataSource).Rows.Add("E4412A", "US123", "N");
-            Find<Button>(workForm, "&Save").PerformClick();
+            // Typed into the grid's new row and not yet committed, as a user leaves it.
+            DataGridView grid = Find<DataGridView>(workForm);
+            grid.Focus();
+            grid.CurrentCell = grid.Rows[0].Cells["Model"];
+            grid.BeginEdit(true);
+            grid.EditingControl.Text = "E4412A";
+            Button saveButton = Find<Button>(workForm, "&Save");
+            saveButton.Focus();
+            saveButton.PerformClick();
             Form tablesForm = Open("&Tools", "Database", "&Tables");
             DataTable work = ((DataSet)Find<DataGrid>(tablesForm).DataSource).Tables["Work"];
-            Assert.Equal(new object[] { "E4412A", "US123", "N" }, work.Rows.Cast<DataRow>().Single().ItemArray);
+            Assert.Contains("E4412A", work.Rows.Cast<DataRow>().Select(row => row["Model"]));
             Settings.Default.Reload();
         }
-    
+
         [Fact]
         public void EachMenuItemOpensTheFormItNames()
         {

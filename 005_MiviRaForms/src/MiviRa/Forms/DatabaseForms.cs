@@ -25,7 +25,8 @@ namespace MiviRa.Forms
 
         void SaveButtonClick(object sender, EventArgs e)
         {
-            Validate();
+            foreach (DataTable table in Database.Tables)
+                BindingContext[Database, table.TableName].EndCurrentEdit();
             Database.WriteXml(Settings.Default.DatabaseFile, XmlWriteMode.WriteSchema);
         }
     }
@@ -36,7 +37,7 @@ namespace MiviRa.Forms
         {
             if (!Database.Tables.Contains("Work"))
                 Database.Tables.Add("Work").Columns.AddRange(new[] { new DataColumn("Model"), new DataColumn("SerialNumber"), new DataColumn("Connector") });
-            DataGridView workGrid = new DataGridView { DataSource = Database.Tables["Work"], Dock = DockStyle.Fill };
+            DataGridView workGrid = new DataGridView { DataSource = Database, DataMember = "Work", Dock = DockStyle.Fill };
             Controls.Add(workGrid);
             workGrid.BringToFront();
         }
