@@ -29,6 +29,14 @@ namespace MiviRa.Instruments.Microwave.PowerMeters
             WriteButton.Click += new EventHandler(WriteButtonClick);
         }
 
+        /// <summary>
+        /// The meter at the address in the address box.
+        /// </summary>
+        Instrument Meter
+        {
+            get { return new Instrument(0, (byte)AddressBox.Value, false); }
+        }
+
         string[] Query(Instrument meter, string header)
         {
             meter.Write(Memory + header + "?");
@@ -37,7 +45,7 @@ namespace MiviRa.Instruments.Microwave.PowerMeters
 
         void ReadButtonClick(object sender, EventArgs e)
         {
-            Instrument meter = new Instrument(0, (byte)AddressBox.Value, false);
+            Instrument meter = Meter;
             string[] frequencies = Query(meter, ":FREQ");
             string[] calFactors = Query(meter, ":GAIN");
             TableGrid.Rows.Clear();
@@ -50,7 +58,7 @@ namespace MiviRa.Instruments.Microwave.PowerMeters
             DataGridViewRow[] rows = TableGrid.Rows.Cast<DataGridViewRow>().Where(row => !row.IsNewRow).ToArray();
             object[] frequencies = rows.Select(row => row.Cells[0].Value).ToArray();
             Array.Sort(frequencies, rows, new SingleComparer());
-            Instrument meter = new Instrument(0, (byte)AddressBox.Value, false);
+            Instrument meter = Meter;
             meter.Write(Memory + ":FREQ " + string.Join(",", frequencies));
             meter.Write(Memory + ":GAIN " + string.Join(",", rows.Select(row => row.Cells[1].Value)));
         }
