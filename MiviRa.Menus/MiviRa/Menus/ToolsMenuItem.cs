@@ -33,9 +33,7 @@ namespace MiviRa.Menus
 
 		void WindowsCalculatorMenuItemClick(object sender, EventArgs e)
 		{
-			// This Process instance is never used. The static Process.Start call launches Calc.exe
-			// by name through the system path.
-			Process process = new Process ();
+			// Process.Start launches Calc.exe by name through the system path.
 			Process.Start("Calc.exe");
 		}
 
