@@ -22,7 +22,7 @@ namespace MiviRa.Menus
 			MenuItems.Add(AboutMiviRaMenuItem);
 
 			IntroToMiviRaMenuItem.Click += new EventHandler(IntroToMiviRaMenuItemClick);
-			MiviRaHelpMenuItem.Click +=    new EventHandler(HelpMenuItemClick);
+			MiviRaHelpMenuItem.Click +=    new EventHandler(MiviRaHelpMenuItemClick);
 			AboutMiviRaMenuItem.Click +=   new EventHandler(AboutMiviRaMenuItemClick);
 			
 		}
@@ -32,7 +32,7 @@ namespace MiviRa.Menus
 			MessageBox.Show ("Intro!");
 		}
 
-		void HelpMenuItemClick(object sender, EventArgs e)
+		void MiviRaHelpMenuItemClick(object sender, EventArgs e)
 		{
 			MessageBox.Show ("Help!");
 		}
